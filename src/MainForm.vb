@@ -891,8 +891,12 @@ Public Class MainForm
         XLocationActual = Me.Location.X + (Width / 2)
         YLocationActual = Me.Location.Y + (Height / 2)
 
-        'Waiting anzeigen
+        'Waiting anzeigen, bis CancelAsync angefordert wird (der Dialog läuft auf diesem Thread)
+        Dim lCloseTimer As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler lCloseTimer.Tick, Sub() If BG_Waiting.CancellationPending Then lWaiting.Close()
+        lCloseTimer.Start()
         lWaiting.ShowDialog()
+        lCloseTimer.Dispose()
 
     End Sub
 
@@ -909,7 +913,7 @@ Public Class MainForm
         MsgBox(gvWordVersion)
     End Sub
 
-    Public Sub WriteLog(pText As String, pTimeInclude As Boolean, Optional pStatus As String = "")
+    Public Shared Sub WriteLog(pText As String, Optional pTimeInclude As Boolean = True, Optional pStatus As String = "")
         If InStr(gvArgumente, "debug", vbTextCompare) > 0 Then
             Dim gvLogFile1 As StreamWriter = File.AppendText(gvLogfile)
             If pTimeInclude Then

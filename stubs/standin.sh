@@ -1,0 +1,43 @@
+# Start glue, sourced by start.sh and tests/run.sh: prepares the stand-in Windows machine in a
+# state folder and sets the environment that points Mono, the WMI stand-in and the program at it.
+#   standin_build              builds the program and the stand-ins (Release)
+#   standin_prepare STATE      on the first run copies the seed into STATE; always puts the
+#                              stand-in programs in place; exports the machine's environment
+#   standin_display            starts Xvfb when there is no DISPLAY
+standin_root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
+
+standin_build() {
+    dotnet build "$standin_root/DordeTro.slnx" -c Release -nologo -v q -clp:ErrorsOnly\;NoSummary "$@" >&2
+}
+
+standin_prepare() {
+    local state=$1 seed="$standin_root/stubs/seed" out="bin/Release/net48"
+    if [ ! -d "$state" ]; then
+        mkdir -p "$state"
+        cp -r "$seed/registry" "$seed/home" "$seed/wmi" "$state/"
+        cp -r "$seed/C" "$state/C:"
+    fi
+    local sys="$state/C:/Windows/System32" office="$state/C:/Program Files/Microsoft Office/root/Office16"
+    mkdir -p "$sys" "$office"
+    for p in cmd powercfg powershell; do
+        install -m 755 "$standin_root/stubs/$p/$out/$p.exe" "$sys/$p.exe"
+    done
+    install -m 755 "$standin_root/stubs/winword/$out/WINWORD.exe" "$office/WINWORD.EXE"
+    set -a
+    . "$seed/environment"
+    set +a
+    export MONO_REGISTRY_PATH="$state/registry" HOME="$state/home" STANDIN_WMI="$state/wmi" MONO_IOMAP=all
+    export PATH="$sys:$PATH"
+}
+
+standin_display() {
+    if [ -z "${DISPLAY:-}" ]; then
+        local n=99
+        while [ -e "/tmp/.X$n-lock" ]; do n=$((n + 1)); done
+        Xvfb ":$n" -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
+        standin_xvfb=$!
+        trap 'kill $standin_xvfb 2>/dev/null' EXIT
+        export DISPLAY=":$n"
+        sleep 1
+    fi
+}
