@@ -481,7 +481,7 @@ Module Changes
                 MainForm.WriteLog("Change_Word: setting 'AllowNetworkLocations' = ok", True, "")
             End If
             If gvWordExceptionOK = False Then
-                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "AllowSubfolders", 1, "REG_DWORD")
+                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "AllowSubFolders", 1, "REG_DWORD")
                 ' The path ends in a backslash, for example \\srv\data\. AllowSubfolders above
                 ' makes the folders below it trusted as well.
                 SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "Path", "\\" & gvServer & "\" & gvShare & "\", "REG_SZ")
@@ -492,10 +492,10 @@ Module Changes
                 MainForm.WriteLog("Change_Word: setting 'Trusted Locations' = ok", True, "")
             Else
                 If gvWordExceptionWithoutSubfolder Then
-                    ' This updates the entry numbered lastLocationKey, so in this branch
-                    ' gvLastLocation must name the existing entry for the share.
-                    SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey).ToString, "AllowSubfolders", 1, "REG_DWORD")
-                    SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey).ToString, "Date", Date.Now.ToString("MM/dd/yyy HH:mm"), "REG_SZ")
+                    ' This updates the existing entry for the share, which Check_WordTrustCenter
+                    ' keeps in gvWordLocation.
+                    SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\" & gvWordLocation, "AllowSubFolders", 1, "REG_DWORD")
+                    SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\" & gvWordLocation, "Date", Date.Now.ToString("MM/dd/yyy HH:mm"), "REG_SZ")
                     MainForm.WriteLog("Change_Word: setting 'AllowSubfolders' in 'Trusted Locations' = ok", True, "")
                 End If
             End If

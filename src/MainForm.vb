@@ -408,6 +408,7 @@ Public Class MainForm
                     Lbl_Setting_Row11.Text = "Ausnahmen vorhanden, aber ohne Unterordner"
                     lTooltip.SetToolTip(Picture_Info_Row11, "Die Ausnahmen im Word Trust Center sind vorhanden, aber ohne Unterordner." &
                                         " Wir empfehlen, dies zu korrigieren.")
+                    Btn_Row11.Visible = True
                     CountCorrections += 1
                 Else
                     'Ausnahmen OK -> grüner Punkt
@@ -891,11 +892,13 @@ Public Class MainForm
         XLocationActual = Me.Location.X + (Width / 2)
         YLocationActual = Me.Location.Y + (Height / 2)
 
-        'Waiting anzeigen, bis CancelAsync angefordert wird (der Dialog läuft auf diesem Thread)
+        'Waiting anzeigen, bis CancelAsync angefordert wird: nicht modal und mit eigener Nachrichtenschleife
+        'auf diesem Thread, damit es MainForm nicht sperrt
+        lWaiting = New DordeTro.Waiting
         Dim lCloseTimer As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler lCloseTimer.Tick, Sub() If BG_Waiting.CancellationPending Then lWaiting.Close()
         lCloseTimer.Start()
-        lWaiting.ShowDialog()
+        Application.Run(lWaiting)
         lCloseTimer.Dispose()
 
     End Sub

@@ -1,8 +1,9 @@
 # Start glue, sourced by start.sh and tests/run.sh: prepares the stand-in Windows machine in a
 # state folder and sets the environment that points Mono, the WMI stand-in and the program at it.
 #   standin_build              builds the program and the stand-ins (Release)
-#   standin_prepare STATE      on the first run copies the seed into STATE; always puts the
-#                              stand-in programs in place; exports the machine's environment
+#   standin_prepare STATE      on the first run copies the seed into STATE (drive C: is the folder
+#                              drive_c, linked as "C:" for MONO_IOMAP; PATH cannot hold a colon);
+#                              always puts the stand-in programs in place; exports the environment
 #   standin_display            starts Xvfb when there is no DISPLAY
 standin_root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 
@@ -15,9 +16,10 @@ standin_prepare() {
     if [ ! -d "$state" ]; then
         mkdir -p "$state"
         cp -r "$seed/registry" "$seed/home" "$seed/wmi" "$state/"
-        cp -r "$seed/C" "$state/C:"
+        cp -r "$seed/C" "$state/drive_c"
+        ln -s drive_c "$state/C:"
     fi
-    local sys="$state/C:/Windows/System32" office="$state/C:/Program Files/Microsoft Office/root/Office16"
+    local sys="$state/drive_c/Windows/System32" office="$state/drive_c/Program Files/Microsoft Office/root/Office16"
     mkdir -p "$sys" "$office"
     for p in cmd powercfg powershell; do
         install -m 755 "$standin_root/stubs/$p/$out/$p.exe" "$sys/$p.exe"
