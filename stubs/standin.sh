@@ -28,6 +28,8 @@ standin_prepare() {
     set -a
     . "$seed/environment"
     set +a
+    # windir is the real path of the Windows folder: Mono's shell-execute drops a drive letter.
+    export windir="$state/drive_c/Windows"
     export MONO_REGISTRY_PATH="$state/registry" HOME="$state/home" STANDIN_WMI="$state/wmi" MONO_IOMAP=all
     export PATH="$sys:$PATH"
 }
