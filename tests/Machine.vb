@@ -38,13 +38,13 @@ Public Class Machine
     ' A registry value as the stand-in machine keeps it on disk, e.g. Value("registry/LocalMachine/
     ' system/currentcontrolset/control/power", "HibernateEnabled"); Nothing when it is missing.
     Public Function Value(pKey As String, pName As String) As String
-        Dim lFile = Path.Combine(State, pKey.ToLowerInvariant(), "values.xml")
+        Dim lFile = Path.Combine(State, pKey, "values.xml")
         If Not File.Exists(lFile) Then Return Nothing
         Return XDocument.Load(lFile).Root.Elements("value").Where(Function(v) v.Attribute("name").Value = pName).Select(Function(v) v.Value.Trim()).FirstOrDefault()
     End Function
 
     Public Function ValueNames(pKey As String) As String()
-        Return XDocument.Load(Path.Combine(State, pKey.ToLowerInvariant(), "values.xml")).Root.Elements("value").Select(Function(v) v.Attribute("name").Value).ToArray()
+        Return XDocument.Load(Path.Combine(State, pKey, "values.xml")).Root.Elements("value").Select(Function(v) v.Attribute("name").Value).ToArray()
     End Function
 
     ' A WMI class of the machine description, e.g. "root/cimv2/power/win32_powerplan".
