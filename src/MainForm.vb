@@ -892,19 +892,22 @@ Public Class MainForm
         XLocationActual = Me.Location.X + (Width / 2)
         YLocationActual = Me.Location.Y + (Height / 2)
 
-        'Waiting anzeigen, bis CancelAsync angefordert wird: nicht modal und mit eigener Nachrichtenschleife
-        'auf diesem Thread, damit es MainForm nicht sperrt
-        lWaiting = New DordeTro.Waiting
-        Dim lCloseTimer As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler lCloseTimer.Tick, Sub() If BG_Waiting.CancellationPending Then lWaiting.Close()
-        lCloseTimer.Start()
-        Application.Run(lWaiting)
-        lCloseTimer.Dispose()
+        'Waiting anzeigen, bis CancelAsync angefordert wird: das Formular gehört zum UI-Thread und wird
+        'gezeigt, sobald dieser frei ist; dieser Thread wartet nur
+        Dim lShow As EventHandler = Sub()
+                                        RemoveHandler Application.Idle, lShow
+                                        If Not BG_Waiting.CancellationPending Then lWaiting.Show()
+                                    End Sub
+        Me.Invoke(Sub() AddHandler Application.Idle, lShow)
+        Do Until BG_Waiting.CancellationPending
+            Thread.Sleep(50)
+        Loop
+        Me.Invoke(Sub() lWaiting.Hide())
 
     End Sub
 
     Private Sub BG_Waiting_Disposed(sender As Object, e As EventArgs) Handles BG_Waiting.Disposed
-        lWaiting.Close()
+        lWaiting.Hide()
     End Sub
 
     Private Sub Picture_Programm_Click(sender As Object, e As EventArgs) Handles Picture_Programm.Click

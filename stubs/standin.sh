@@ -30,7 +30,8 @@ standin_prepare() {
     set +a
     # windir is the real path of the Windows folder: Mono's shell-execute drops a drive letter.
     export windir="$state/drive_c/Windows"
-    export MONO_REGISTRY_PATH="$state/registry" HOME="$state/home" STANDIN_WMI="$state/wmi" MONO_IOMAP=all
+    # XIM off: Mono crashes now and then in libX11 (_XUnregisterFilter) when windows come and go.
+    export MONO_REGISTRY_PATH="$state/registry" HOME="$state/home" STANDIN_WMI="$state/wmi" MONO_IOMAP=all MONO_WINFORMS_XIM_STYLE=disabled
     export PATH="$sys:$PATH"
 }
 
