@@ -15,8 +15,13 @@ Public Class Machine
 
     ' Runs the program through Host with the steps; returns what Host printed.
     Public Function Run(ParamArray pSteps As String()) As String()
-        Return Bash(". ""$0/stubs/standin.sh"" && standin_prepare ""$1"" && cd ""$1"" && exec mono ""$2"" ""${@:3}""",
+        Return Bash(". ""$0/stubs/standin.sh"" && standin_prepare ""$1"" && standin_run ""$1"" mono ""$2"" ""${@:3}""",
                     GetType(Machine).Assembly.Location, pSteps).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    ' Starts the update server stand-in of this machine; the caller stops it with Kill.
+    Public Function UpdateServer() As Process
+        Return Process.GetProcessById(CInt(Bash(". ""$0/stubs/standin.sh"" && standin_updates ""$1"" && trap - EXIT && echo $standin_pids")))
     End Function
 
     Private Function Bash(pScript As String, ParamArray pArgs As Object()) As String

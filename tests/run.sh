@@ -6,6 +6,7 @@ set -eu
 . "$(dirname "$0")/../stubs/standin.sh"
 standin_build
 runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^[^/]*//')/xunit.runner.console/2.9.3" -name xunit.console.exe -path "*net48*" | head -1)
+rm -rf "$standin_root/tests/state"
 standin_prepare "$standin_root/tests/state/xunit"
 standin_display
 cd "$standin_root/tests/state/xunit"
