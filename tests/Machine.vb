@@ -13,9 +13,10 @@ Public Class Machine
         Bash("rm -rf ""$1"" && . ""$0/stubs/standin.sh"" && standin_prepare ""$1""")
     End Sub
 
-    ' Runs the program through Host with the steps; returns what Host printed.
+    ' Runs the program through Host with the steps; returns what Host printed (its errors go to
+    ' host.err in the state folder).
     Public Function Run(ParamArray pSteps As String()) As String()
-        Return Bash(". ""$0/stubs/standin.sh"" && standin_prepare ""$1"" && standin_run ""$1"" mono ""$2"" ""${@:3}""",
+        Return Bash(". ""$0/stubs/standin.sh"" && standin_prepare ""$1"" && standin_run ""$1"" mono ""$2"" ""${@:3}"" 2>>""$1/host.err""",
                     GetType(Machine).Assembly.Location, pSteps).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
