@@ -12,7 +12,10 @@ Public Class UpdateTests
         Try
             Return pMachine.Run("debug", "start", "answer:Yes", "click:Link_Update")
         Finally
-            lServer?.Kill()
+            If lServer IsNot Nothing Then
+                lServer.Kill()
+                lServer.WaitForExit()
+            End If
         End Try
     End Function
 

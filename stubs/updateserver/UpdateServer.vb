@@ -18,6 +18,7 @@ Module UpdateServer
         Dim lFolder = args(0)
         Dim lCertificate As New X509Certificate2(Path.Combine(lFolder, "server.pfx"), "")
         Dim lListener As New TcpListener(IPAddress.Loopback, 443)
+        lListener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         lListener.Start()
         Do
             Using lClient = lListener.AcceptTcpClient(), lStream As New SslStream(lClient.GetStream())
