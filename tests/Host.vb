@@ -4,9 +4,9 @@
 '   row|N|colour|status|button visible|button enabled, os|text, all|visible|enabled,
 '   waiting|open or closed        after start and after each click
 '   dialog|title|text             each message box or About box, answered with the set answer
-' Steps: reg:KEY|NAME|KIND|VALUE sets a registry value before start (KIND dword, sz or multisz,
-' VALUE - deletes it), start, click:CONTROL, answer:DIALOGRESULT, close.
-' Any other word (such as debug) only stands on the program's command line.
+' Steps: reg:KEY|NAME|KIND|VALUE sets a registry value before start (KIND dword or sz, VALUE -
+' deletes it), start, answer:DIALOGRESULT, click:CONTROL. At the end the window is closed as
+' the user closes it. Any other word (such as debug) only stands on the program's command line.
 Imports System.Reflection
 Imports System.Threading
 Imports Microsoft.Win32
@@ -27,8 +27,7 @@ Module Host
                         If lParts(3) = "-" Then
                             lKey.DeleteValue(lParts(1), False)
                         Else
-                            lKey.SetValue(lParts(1), If(lParts(2) = "multisz", CObj({lParts(3)}), lParts(3)),
-                                          If(lParts(2) = "dword", RegistryValueKind.DWord, If(lParts(2) = "sz", RegistryValueKind.String, RegistryValueKind.MultiString)))
+                            lKey.SetValue(lParts(1), lParts(3), If(lParts(2) = "dword", RegistryValueKind.DWord, RegistryValueKind.String))
                         End If
                     End Using
                 Case "start"
@@ -46,9 +45,6 @@ Module Host
                     PrintWindow()
                 Case "answer"
                     mAnswer = [Enum].Parse(GetType(DialogResult), lArg)
-                Case "close"
-                    mForm.Invoke(New Action(Sub() mForm.Close()))
-                    lProgram.Join(60000)
             End Select
         Next
         If lProgram IsNot Nothing AndAlso lProgram.IsAlive Then

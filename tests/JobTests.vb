@@ -28,11 +28,11 @@ Public Class JobTests
     Public Sub Restart_AfterACorrectionAsksAndOnYesRunsShutdownThroughCmd()
         Dim lQuestion = "dialog|Frage|Der PC muss neu gestartet werden, damit die Änderungen wirksam werden. Soll der Neustart jetzt erfolgen?"
         Dim lNo As New Machine()
-        Assert.Contains(lNo.Run("start", "click:Btn_Row6", "answer:No", "close"), Function(l) l.StartsWith(lQuestion))
+        Assert.Contains(lNo.Run("start", "click:Btn_Row6", "answer:No"), Function(l) l.StartsWith(lQuestion))
         Assert.False(File.Exists(Path.Combine(lNo.State, "cmd.log")))
 
         Dim lYes As New Machine()
-        Assert.Contains(lYes.Run("start", "click:Btn_Row6", "answer:Yes", "close"), Function(l) l.StartsWith(lQuestion))
+        Assert.Contains(lYes.Run("start", "click:Btn_Row6", "answer:Yes"), Function(l) l.StartsWith(lQuestion))
         Assert.Equal("/C shutdown -r -f -t 0" & vbLf, File.ReadAllText(Path.Combine(lYes.State, "cmd.log")))
     End Sub
 
