@@ -88,6 +88,8 @@ Module Host
         Loop Until Date.Now > lUntil OrElse (mForm IsNot Nothing AndAlso mForm.IsHandleCreated AndAlso
             CBool(mForm.Invoke(New Func(Of Boolean)(Function() mForm.Lbl_Windows.Text <> "Windows:" AndAlso
                 Not (mForm.BackgroundWorker_Check.IsBusy OrElse mForm.BG_Waiting.IsBusy OrElse mForm.Updateworker.IsBusy)))))
+        ' The window settles: what the UI thread does once idle (such as showing a form) is seen too.
+        Thread.Sleep(500)
     End Sub
 
     Private Sub PrintWindow()

@@ -13,6 +13,7 @@ Public Class JobTests
         Dim lAfter = Machine.Lines(lOut, "row|").Skip(11).ToArray()
         Assert.All(lAfter, Sub(r) Assert.Matches("^row\|\d+\|green\|.*\|True\|False$", r))
         Assert.Equal("all|True|False", Machine.Lines(lOut, "all|").Last())
+        Assert.Equal("waiting|closed", Machine.Lines(lOut, "waiting|").Last())
         Assert.Equal("0", lMachine.Value("registry/LocalMachine/system/currentcontrolset/control/power", "HibernateEnabled"))
         Assert.Equal("1", lMachine.Value("home/.mono/registry/CurrentUser/software/microsoft/windows nt/currentversion/windows", "LegacyDefaultPrinterMode"))
         Assert.Contains("SettingIndexValue=0", lMachine.Wmi("root/cimv2/power/win32_powersettingdataindex"))
