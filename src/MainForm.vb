@@ -893,10 +893,10 @@ Public Class MainForm
         YLocationActual = Me.Location.Y + (Height / 2)
 
         'Waiting anzeigen, bis CancelAsync angefordert wird: das Formular gehört zum UI-Thread und wird
-        'gezeigt, sobald dieser frei ist; dieser Thread wartet nur
+        'gezeigt, sobald dieser frei ist, solange die Arbeit noch läuft; dieser Thread wartet nur
         Dim lShow As EventHandler = Sub()
                                         RemoveHandler Application.Idle, lShow
-                                        If Not BG_Waiting.CancellationPending Then lWaiting.Show()
+                                        If BG_Waiting.IsBusy AndAlso Not BG_Waiting.CancellationPending Then lWaiting.Show()
                                     End Sub
         Me.Invoke(Sub() AddHandler Application.Idle, lShow)
         Do Until BG_Waiting.CancellationPending
