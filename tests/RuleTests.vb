@@ -102,6 +102,12 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub Word_IsFoundWhenItsServerCommandLineHasASwitch()
+        Dim lOut = New Machine().Run("reg:HKLM\SOFTWARE\Classes\CLSID\{00020906-0000-0000-C000-000000000046}\LocalServer32||sz|""C:/Program Files/Microsoft Office/root/Office16/WINWORD.EXE"" /Automation", "start")
+        Assert.Equal({"row|11|red|Alle Ausnahmen fehlen|True|True"}, Machine.Lines(lOut, "row|11|"))
+    End Sub
+
+    <Fact>
     Public Sub Word_ALocationWithoutSubfoldersIsCorrectedInPlace()
         Dim lMachine As New Machine()
         Dim lLocations = "HKCU\Software\Microsoft\Office\16.0\Word\Security\Trusted Locations"
