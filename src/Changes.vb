@@ -147,10 +147,10 @@ Module Changes
                 ' get this value instead of 255 (0xFF), which turns off all IPv6 components except
                 ' loopback.
                 SetRegistryHKLM("SYSTEM\CurrentControlSet\Services\Tcpip6\Parameters", "DisabledComponents", "32", "REG_DWORD")
-                SetRegistryHKLM("SYSTEM\CurrentControlSet001\Services\Tcpip6\Parameters", "DisabledComponents", "32", "REG_DWORD")
+                SetRegistryHKLM("SYSTEM\ControlSet001\Services\Tcpip6\Parameters", "DisabledComponents", "32", "REG_DWORD")
             Else
                 SetRegistryHKLM("SYSTEM\CurrentControlSet\Services\Tcpip6\Parameters", "DisabledComponents", "255", "REG_DWORD")
-                SetRegistryHKLM("SYSTEM\CurrentControlSet001\Services\Tcpip6\Parameters", "DisabledComponents", "255", "REG_DWORD")
+                SetRegistryHKLM("SYSTEM\ControlSet001\Services\Tcpip6\Parameters", "DisabledComponents", "255", "REG_DWORD")
             End If
             ' DisabledComponents is read when Windows starts, so a restart is flagged.
             gvRestartRequired = True
