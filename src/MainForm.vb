@@ -254,6 +254,7 @@ Public Class MainForm
             Lbl_Setting_Row3.Text = "Aktiviert"
             lTooltip.SetToolTip(Picture_Info_Row3, "Wir empfehlen den Ruhezustand zu deaktivieren.")
             Btn_Row3.Visible = True
+            CountCorrections += 1
         End If
 
         'Row4 - Energiespareinstellung AC
@@ -271,6 +272,7 @@ Public Class MainForm
                 Lbl_Setting_Row4.Text = "min. Prozessorlstg. nicht OK = " & gvMinimalPowerAC & "%"
                 lTooltip.SetToolTip(Picture_Info_Row4, "Wir empfehlen den PC auf Höchstleistung bzw. die min. Prozessorlstg. auf 100% stellen")
                 Btn_Row4.Visible = True
+                CountCorrections += 1
             End If
         End If
 
@@ -284,6 +286,7 @@ Public Class MainForm
             Lbl_Setting_Row5.Text = "nach " & gvRuhezustandNach & " Sek. aktiviert"
             lTooltip.SetToolTip(Picture_Info_Row5, "Wir empfehlen den Energiesparmodus zu deaktivieren")
             Btn_Row5.Visible = True
+            CountCorrections += 1
         End If
 
         'Row6 - Offlinedateien
