@@ -403,13 +403,14 @@ Module Changes
                 MainForm.WriteLog("Change_Energyplan: Set Eneryplan = " & PSI.Arguments, True, "")
                 PS = Process.Start(PSI)
                 PS.WaitForExit()
-                MainForm.Btn_Row4.Enabled = False
-                MainForm.Picture_Row4.BackgroundImage = My.Resources.green_dot_50
-                MainForm.Lbl_Setting_Row4.Text = "Höchstleistung"
-                MainForm.lTooltip.SetToolTip(MainForm.Picture_Info_Row4, "Die Prozessorleistung steht auf Höchstleistung. Es besteht kein Handlungsbedarf.")
                 ' ExitCode is valid only after WaitForExit. This method has no Try, so an
                 ' exception from Process.Start goes to the caller.
-                If PS.ExitCode <> 0 Then
+                If PS.ExitCode = 0 Then
+                    MainForm.Btn_Row4.Enabled = False
+                    MainForm.Picture_Row4.BackgroundImage = My.Resources.green_dot_50
+                    MainForm.Lbl_Setting_Row4.Text = "Höchstleistung"
+                    MainForm.lTooltip.SetToolTip(MainForm.Picture_Info_Row4, "Die Prozessorleistung steht auf Höchstleistung. Es besteht kein Handlungsbedarf.")
+                Else
                     MessageBox.Show("Der Energiesparplan konnte nicht auf Höchstleistung gesetzt werden", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     MainForm.WriteLog("Change_Energyplan: " & PS.ExitCode, True, "Error")
                 End If
@@ -426,11 +427,12 @@ Module Changes
                 MainForm.WriteLog("Change_Energyplan: SETACVALUEINDEX = " & PSI.Arguments, True, "")
                 PS = Process.Start(PSI)
                 PS.WaitForExit()
-                MainForm.Btn_Row4.Enabled = False
-                MainForm.Picture_Row4.BackgroundImage = My.Resources.green_dot_50
-                MainForm.Lbl_Setting_Row4.Text = "Höchstleistung"
-                MainForm.lTooltip.SetToolTip(MainForm.Picture_Info_Row4, "Die Prozessorleistung steht auf Höchstleistung. Es besteht kein Handlungsbedarf.")
-                If PS.ExitCode <> 0 Then
+                If PS.ExitCode = 0 Then
+                    MainForm.Btn_Row4.Enabled = False
+                    MainForm.Picture_Row4.BackgroundImage = My.Resources.green_dot_50
+                    MainForm.Lbl_Setting_Row4.Text = "Höchstleistung"
+                    MainForm.lTooltip.SetToolTip(MainForm.Picture_Info_Row4, "Die Prozessorleistung steht auf Höchstleistung. Es besteht kein Handlungsbedarf.")
+                Else
                     MessageBox.Show("Der Prozessorleistung konnte nicht auf 100% gesetzt werden", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     MainForm.WriteLog("Change_Energyplan: " & PS.ExitCode, True, "Error")
                 End If
@@ -453,10 +455,12 @@ Module Changes
         MainForm.WriteLog("Change_Energyplan: Standby-Timeout-AC = " & PSI.Arguments, True, "")
         PS = Process.Start(PSI)
         PS.WaitForExit()
-        MainForm.Btn_Row5.Enabled = False
-        MainForm.Picture_Row5.BackgroundImage = My.Resources.green_dot_50
-        MainForm.Lbl_Setting_Row5.Text = "Deaktiviert"
-        MainForm.lTooltip.SetToolTip(MainForm.Picture_Info_Row5, "Der Energiesparmodus ist deaktiviert. Es besteht kein Handlungsbedarf.")
+        If PS.ExitCode = 0 Then
+            MainForm.Btn_Row5.Enabled = False
+            MainForm.Picture_Row5.BackgroundImage = My.Resources.green_dot_50
+            MainForm.Lbl_Setting_Row5.Text = "Deaktiviert"
+            MainForm.lTooltip.SetToolTip(MainForm.Picture_Info_Row5, "Der Energiesparmodus ist deaktiviert. Es besteht kein Handlungsbedarf.")
+        End If
         MainForm.WriteLog("Change_Energysafer: <-", True, "")
         If PS.ExitCode <> 0 Then
             MessageBox.Show("Der Energiesparmodus konnte nicht deaktiviert werden", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
