@@ -174,8 +174,9 @@ Module Changes
             ' written.
             If gvPageFileIsMultistring = False Then
                 MainForm.WriteLog("Change_Pagefile: Delete PagingFiles", True, "")
-                Dim skey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management\", True)
-                skey.DeleteValue("PagingFiles")
+                Using skey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management\", True)
+                    skey.DeleteValue("PagingFiles")
+                End Using
             End If
             ' The single entry holds the path, then the initial size and then the maximum size in
             ' MB, so both sizes are fixed at 8192 MB (8 GB).

@@ -9,6 +9,7 @@ Imports System.Threading
 Public Class MainForm
 
     Dim lWaiting As New DordeTro.Waiting
+    Shared lLogLock As New Object
     Public lTooltip As New ToolTip
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -865,7 +866,7 @@ Public Class MainForm
 
             'Programm beenden
             WriteLog("Updateworker_DoWork: <-", True)
-            Close()
+            Invoke(Sub() Close())
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
             WriteLog("Updateworker_DoWork: " & ex.Message, True, "Error")
@@ -924,14 +925,17 @@ Public Class MainForm
 
     Public Shared Sub WriteLog(pText As String, Optional pTimeInclude As Boolean = True, Optional pStatus As String = "")
         If InStr(gvArgumente, "debug", vbTextCompare) > 0 Then
-            Dim gvLogFile1 As StreamWriter = File.AppendText(gvLogfile)
-            If pTimeInclude Then
-                gvLogFile1.WriteLine(Date.Now.ToString("yyyy-MM-dd") & vbTab & Date.Now.ToString("HH:mm:ss") & vbTab &
-                            pStatus & vbTab & pText)
-            Else
-                gvLogFile1.WriteLine(pText)
-            End If
-            gvLogFile1.Close()
+            'Immer nur ein Thread schreibt, denn die Logdatei kann nur einmal zum Schreiben offen sein
+            SyncLock lLogLock
+                Dim gvLogFile1 As StreamWriter = File.AppendText(gvLogfile)
+                If pTimeInclude Then
+                    gvLogFile1.WriteLine(Date.Now.ToString("yyyy-MM-dd") & vbTab & Date.Now.ToString("HH:mm:ss") & vbTab &
+                                pStatus & vbTab & pText)
+                Else
+                    gvLogFile1.WriteLine(pText)
+                End If
+                gvLogFile1.Close()
+            End SyncLock
         End If
     End Sub
 
