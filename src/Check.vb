@@ -955,7 +955,8 @@ Module Check
             ' The LocalServer32 default value is the server's command line. Quotes are removed and
             ' switches after the .exe, such as /Automation, are cut off to get a file path.
             gvPathToWinword = Replace(result.ToString, Chr(34), "", 1, -1, CompareMethod.Text)
-            If InStr(1, gvPathToWinword, ".exe", CompareMethod.Text) > 0 Then gvPathToWinword = Mid(gvPathToWinword, 1, InStr(1, gvPathToWinword, ".exe", CompareMethod.Text) + 3)
+            Dim lExeEnd As Integer = InStr(1, gvPathToWinword, ".exe", CompareMethod.Text) + 3
+            If lExeEnd > 3 Then gvPathToWinword = Mid(gvPathToWinword, 1, lExeEnd)
             WriteLog("Check_WordInstall: gvPathToWinword = " & gvPathToWinword)
             If File.Exists(gvPathToWinword) Then
                 WriteLog("Check_WordInstall: Word exists")
