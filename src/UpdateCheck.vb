@@ -13,24 +13,23 @@ Module UpdateCheck
 
         MainForm.WriteLog("MySQL_Zugriff: ->", True, "")
         Try
-            Dim reg As System.Net.WebRequest = System.Net.WebRequest.Create(url)
-            reg.Method = method
+            Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(url)
+            request.Method = method
 
-            Dim raw As String = data
-            Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(raw)
+            Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(data)
 
-            reg.ContentType = "application/x-www-form-urlencoded"
+            request.ContentType = "application/x-www-form-urlencoded"
             ' This is the UTF-8 byte count, not the character count: "ä" counts as 2.
-            reg.ContentLength = bytes.Length
-            Dim stream As System.IO.Stream = reg.GetRequestStream()
+            request.ContentLength = bytes.Length
+            Dim stream As System.IO.Stream = request.GetRequestStream()
             stream.Write(bytes, 0, bytes.Length)
             stream.Close()
-            Dim response As System.Net.WebResponse = reg.GetResponse()
+            Dim response As System.Net.WebResponse = request.GetResponse()
             stream = response.GetResponseStream()
-            Dim send As New System.IO.StreamReader(stream)
-            Dim tmp As String = send.ReadToEnd()
+            Dim reader As New System.IO.StreamReader(stream)
+            Dim tmp As String = reader.ReadToEnd()
 
-            send.Close()
+            reader.Close()
             stream.Close()
             response.Close()
             MainForm.WriteLog("MySQL_Zugriff: Return '" & tmp & "'", True, "")
@@ -54,28 +53,27 @@ Module UpdateCheck
     Public Function SplittenUpdateCheck(Source As String, Optional ByVal Spalte_tool As Integer = -1, Optional ByVal Spalte_version As Integer = -1, Optional ByVal Spalte_download_dropbox As Integer = -1, Optional ByVal Spalte_download_dentalvision As Integer = -1)
 
         MainForm.WriteLog("SplittenUpdateCheck: ->", True, "")
-        Dim B1() As String = Split(Source, "?S?")
+        Dim Zeilen() As String = Split(Source, "?S?")
         MainForm.WriteLog("SplittenUpdateCheck: Source = " & Source, True, "")
 
         ' Only the first row is read; further rows are ignored.
-        For i1 = 0 To 0
-            Dim Itema As String = B1(i1)
-            Dim Item() As String = Split(Itema, "???")
+        For i = 0 To 0
+            Dim Spalten() As String = Split(Zeilen(i), "???")
             If Not Spalte_tool = -1 Then
-                gvsql_tool = Item(Spalte_tool)
-                MainForm.WriteLog("SplittenUpdateCheck: Tool = " & Item(Spalte_tool), True, "")
+                gvsql_tool = Spalten(Spalte_tool)
+                MainForm.WriteLog("SplittenUpdateCheck: Tool = " & Spalten(Spalte_tool), True, "")
             End If
             If Not Spalte_version = -1 Then
-                gvsql_version = Item(Spalte_version)
-                MainForm.WriteLog("SplittenUpdateCheck: Version = " & Item(Spalte_version), True, "")
+                gvsql_version = Spalten(Spalte_version)
+                MainForm.WriteLog("SplittenUpdateCheck: Version = " & Spalten(Spalte_version), True, "")
             End If
             If Not Spalte_download_dropbox = -1 Then
-                gvsql_dl_dropbox = Item(Spalte_download_dropbox)
-                MainForm.WriteLog("SplittenUpdateCheck: Download Dropbox = " & Item(Spalte_download_dropbox), True, "")
+                gvsql_dl_dropbox = Spalten(Spalte_download_dropbox)
+                MainForm.WriteLog("SplittenUpdateCheck: Download Dropbox = " & Spalten(Spalte_download_dropbox), True, "")
             End If
             If Not Spalte_download_dentalvision = -1 Then
-                gvsql_dl_dv = Item(Spalte_download_dentalvision)
-                MainForm.WriteLog("SplittenUpdateCheck: Download Dentalvision = " & Item(Spalte_download_dentalvision), True, "")
+                gvsql_dl_dv = Spalten(Spalte_download_dentalvision)
+                MainForm.WriteLog("SplittenUpdateCheck: Download Dentalvision = " & Spalten(Spalte_download_dentalvision), True, "")
             End If
         Next
         MainForm.WriteLog("SplittenUpdateCheck: <-", True, "")
