@@ -678,8 +678,7 @@ Public Class MainForm
             WriteLog("MainForm_FormClosing: Restartquestion = " & lRestartQuestion, True)
 
             If lRestartQuestion = DialogResult.Yes Then
-                Dim p As System.Diagnostics.Process
-                p = System.Diagnostics.Process.Start(Environ("windir") & "\System32\cmd.exe", "/C shutdown -r -f -t 0")
+                System.Diagnostics.Process.Start(Environ("windir") & "\System32\cmd.exe", "/C shutdown -r -f -t 0")
             End If
         End If
         WriteLog("MainForm_FormClosing: JALNEDOR Windows Check closed", True)
@@ -838,25 +837,25 @@ Public Class MainForm
 
             'batch-file creating
             WriteLog("Updateworker_DoWork: Writing the Batchfile...", True)
-            Using filewriteform As StreamWriter = New StreamWriter(File.Create(Environ("TEMP") & "\DordeTroUpdater.bat", 1),
+            Using lBatchWriter As StreamWriter = New StreamWriter(File.Create(Environ("TEMP") & "\DordeTroUpdater.bat", 1),
                 Encoding.GetEncoding(850))
-                filewriteform.WriteLine("@echo off")
-                filewriteform.WriteLine("echo QuaroZo DordeTro wird nun gleich auf die neue Version gebracht...")
-                filewriteform.WriteLine("timeout /T 10")
+                lBatchWriter.WriteLine("@echo off")
+                lBatchWriter.WriteLine("echo QuaroZo DordeTro wird nun gleich auf die neue Version gebracht...")
+                lBatchWriter.WriteLine("timeout /T 10")
 
-                filewriteform.WriteLine("taskkill /IM " & Chr(34) & "DordeTro.exe" & Chr(34) & " /F")
-                filewriteform.WriteLine("cls")
-                filewriteform.WriteLine("echo Laufender Prozess wurden beendet, die neue Datei wird nun entpackt...")
-                filewriteform.WriteLine("timeout /T 4")
-                filewriteform.WriteLine("c:")
+                lBatchWriter.WriteLine("taskkill /IM " & Chr(34) & "DordeTro.exe" & Chr(34) & " /F")
+                lBatchWriter.WriteLine("cls")
+                lBatchWriter.WriteLine("echo Laufender Prozess wurden beendet, die neue Datei wird nun entpackt...")
+                lBatchWriter.WriteLine("timeout /T 4")
+                lBatchWriter.WriteLine("c:")
 
-                filewriteform.WriteLine("cd " & Environ("TEMP"))
-                filewriteform.WriteLine("copy /Y DordeTro.exe " & Chr(34) & Application.StartupPath & "\DordeTro.exe" &
+                lBatchWriter.WriteLine("cd " & Environ("TEMP"))
+                lBatchWriter.WriteLine("copy /Y DordeTro.exe " & Chr(34) & Application.StartupPath & "\DordeTro.exe" &
                                         Chr(34))
 
-                filewriteform.WriteLine("start " & Chr(34) & Chr(34) & " " & Chr(34) & Application.StartupPath & "\DordeTro.exe" & Chr(34))
+                lBatchWriter.WriteLine("start " & Chr(34) & Chr(34) & " " & Chr(34) & Application.StartupPath & "\DordeTro.exe" & Chr(34))
 
-                filewriteform.WriteLine("rem Pause")
+                lBatchWriter.WriteLine("rem Pause")
             End Using
 
             'Starte Update-Prozess
@@ -885,9 +884,9 @@ Public Class MainForm
     Private Sub Start_DordeTro_Update()
         WriteLog("Start_DordeTro_Update: ->", True)
         WriteLog("Start_DordeTro_Update: Starting DordeTroUpdater.bat", True)
-        Dim procB As System.Diagnostics.Process
-        procB = System.Diagnostics.Process.Start(Environ("TEMP") & "\DordeTroUpdater.bat", "")
-        procB.WaitForExit()
+        Dim lUpdater As System.Diagnostics.Process
+        lUpdater = System.Diagnostics.Process.Start(Environ("TEMP") & "\DordeTroUpdater.bat", "")
+        lUpdater.WaitForExit()
         WriteLog("Start_DordeTro_Update: <-", True)
     End Sub
     Private Sub BG_Waiting_DoWork(sender As Object, e As DoWorkEventArgs) Handles BG_Waiting.DoWork
@@ -915,8 +914,8 @@ Public Class MainForm
     End Sub
 
     Private Sub Picture_Programm_Click(sender As Object, e As EventArgs) Handles Picture_Programm.Click
-        Dim about1 As New About
-        about1.ShowDialog(Me)
+        Dim lAbout As New About
+        lAbout.ShowDialog(Me)
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -927,14 +926,14 @@ Public Class MainForm
         If InStr(gvArgumente, "debug", vbTextCompare) > 0 Then
             'Immer nur ein Thread schreibt, denn die Logdatei kann nur einmal zum Schreiben offen sein
             SyncLock lLogLock
-                Dim gvLogFile1 As StreamWriter = File.AppendText(gvLogfile)
+                Dim lLogWriter As StreamWriter = File.AppendText(gvLogfile)
                 If pTimeInclude Then
-                    gvLogFile1.WriteLine(Date.Now.ToString("yyyy-MM-dd") & vbTab & Date.Now.ToString("HH:mm:ss") & vbTab &
+                    lLogWriter.WriteLine(Date.Now.ToString("yyyy-MM-dd") & vbTab & Date.Now.ToString("HH:mm:ss") & vbTab &
                                 pStatus & vbTab & pText)
                 Else
-                    gvLogFile1.WriteLine(pText)
+                    lLogWriter.WriteLine(pText)
                 End If
-                gvLogFile1.Close()
+                lLogWriter.Close()
             End SyncLock
         End If
     End Sub
