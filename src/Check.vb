@@ -80,7 +80,7 @@ Module Check
             ' "###" is the default passed to GetValue, so it marks a missing value. A missing key
             ' leaves the RegistryKey as Nothing, and GetValue then throws into the Catch.
             result = lRegkey.GetValue("Start", "###").ToString
-            WriteLog("IPv6Possible: Start = " & result.ToString)
+            WriteLog("IPv6Possible: Start = " & result)
             If result <> "###" Then
                 WriteLog("IPv6Possible: Return True")
                 WriteLog("IPv6Possible: <-")
@@ -217,7 +217,7 @@ Module Check
             lRegkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", False)
             ' Only the presence of ExistingPageFiles is tested, not its content.
             result = lRegkey.GetValue("ExistingPageFiles", "###").ToString
-            WriteLog("Check_PageFile: ExistingPageFiles = " & result.ToString)
+            WriteLog("Check_PageFile: ExistingPageFiles = " & result)
             If result <> "###" Then
                 WriteLog("Check_PageFile: Return True")
                 WriteLog("Check_PageFile: <-")
@@ -267,7 +267,7 @@ Module Check
                 ' first entry of a multi-string is examined, so page files on further drives are
                 ' not checked.
                 lStringvalues = TryCast(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Control\Session Manager\Memory Management", "PagingFiles", "###"), String())
-                lPagingFiles = lStringvalues(0).ToString
+                lPagingFiles = lStringvalues(0)
                 lSplitSingleString = Split(lPagingFiles, " ", -1, CompareMethod.Text)
 
                 WriteLog("CheckPageFileSize: MultiString = True")
@@ -338,7 +338,7 @@ Module Check
 
             lRegkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Power", False)
             result = lRegkey.GetValue("HibernateEnabled", "###").ToString
-            WriteLog("Check_Hiberfil: HibernateEnabled = " & result.ToString)
+            WriteLog("Check_Hiberfil: HibernateEnabled = " & result)
             ' Values other than "1" and "0", including a missing value, leave gvHiberfil
             ' unchanged. Only a failure to open the key sets it True.
             If result = "1" Then
@@ -451,7 +451,7 @@ Module Check
 
         WriteLog("Check_Energysafer: ->")
         Try
-            Dim objWMIService
+            Dim objWMIService As ManagementObjectSearcher
 
             ' The setting is found by its German name, as in Check_Energyplan.
             objWMIService = New ManagementObjectSearcher("root\CIMV2\power", "SELECT ElementName,InstanceID FROM Win32_PowerSetting")
@@ -498,14 +498,14 @@ Module Check
 
             lRegkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\services\CSC", False)
             result = lRegkey.GetValue("Start", "###").ToString
-            WriteLog("Check_OfflineFiles: CSC\Start = " & result.ToString)
+            WriteLog("Check_OfflineFiles: CSC\Start = " & result)
             lRegkey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\services\CscService", False)
-            Dim result1 As String = lRegkey.GetValue("Start", "###").ToString
-            WriteLog("Check_OfflineFiles: CscService\Start = " & result1.ToString)
+            Dim resultCscService As String = lRegkey.GetValue("Start", "###").ToString
+            WriteLog("Check_OfflineFiles: CscService\Start = " & resultCscService)
 
             ' Start 4 is the disabled start type. Offline files count as off only when both the
             ' CSC driver and CscService are disabled; a missing value or key counts as active.
-            If result = "4" And result1 = "4" Then
+            If result = "4" And resultCscService = "4" Then
                 gvOfflineFilesActive = False
                 WriteLog("Check_OfflineFiles: gvOfflineFilesActive = False")
             Else
@@ -539,7 +539,7 @@ Module Check
             End If
 
             result = lRegkey.GetValue("CFServerRoot", "###").ToString
-            WriteLog("Check_CFServerRoot: CFServerRoot = " & result.ToString)
+            WriteLog("Check_CFServerRoot: CFServerRoot = " & result)
 
             If result <> "###" Then
                 ' A colon means the server root is a local drive path. This computer is then the
@@ -589,7 +589,7 @@ Module Check
             lRegkey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", False)
 
             result = lRegkey.GetValue("1806", "###").ToString
-            WriteLog("Check_UnsecureApps: 1806 = " & result.ToString)
+            WriteLog("Check_UnsecureApps: 1806 = " & result)
             ' Only "0" counts as allowed. A missing value or key gives False.
             If result <> "0" Then
                 gvUnsecureAppsAllowed = False
@@ -744,15 +744,10 @@ Module Check
 
             'Netzlaufwerk ermitteln
             If File.Exists("C:\Users\Public\QuaroZo\Express\cfex.ini") Then
-                Dim strComputer As String
-                strComputer = "CFEX"
-                Dim strkey As String
-                strkey = "datendir"
-
                 ' Reads section CFEX, key datendir, and keeps only the first three characters,
                 ' e.g. "F:\Daten" gives "F:\". Without the INI file, gvNetdriveletter keeps its
                 ' previous value.
-                gvNetdriveletter = INIRead(strComputer, strkey, "C:\Users\Public\QuaroZo\Express\cfex.ini")
+                gvNetdriveletter = INIRead("CFEX", "datendir", "C:\Users\Public\QuaroZo\Express\cfex.ini")
                 gvNetdriveletter = Mid(gvNetdriveletter, 1, 3)
                 WriteLog("Check_Defender: gvNetdriveletter = " & gvNetdriveletter)
 
@@ -954,7 +949,7 @@ Module Check
             End If
             ' The LocalServer32 default value is the server's command line. Quotes are removed and
             ' switches after the .exe, such as /Automation, are cut off to get a file path.
-            gvPathToWinword = Replace(result.ToString, Chr(34), "", 1, -1, CompareMethod.Text)
+            gvPathToWinword = Replace(result, Chr(34), "", 1, -1, CompareMethod.Text)
             Dim lExeEnd As Integer = InStr(1, gvPathToWinword, ".exe", CompareMethod.Text) + 3
             If lExeEnd > 3 Then gvPathToWinword = Mid(gvPathToWinword, 1, lExeEnd)
             WriteLog("Check_WordInstall: gvPathToWinword = " & gvPathToWinword)
