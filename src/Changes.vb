@@ -15,38 +15,38 @@ Module Changes
         MainForm.WriteLog("SetRegistryHKLM: ->", True, "")
         MainForm.WriteLog("SetRegistryHKLM: SubKey = " & SubKey & ", ValueName = " & ValueName & ", Value = " & Value & ", ValueKind = " & ValueKind, True, "")
         If gvBits = "32" Then
-            Using rk1 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
+            Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
                 If ValueKind = "REG_DWORD" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
                         ' For REG_DWORD the string must convert to an integer; otherwise SetValue
                         ' throws an ArgumentException.
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.DWord)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
                     End Using
                 ElseIf ValueKind = "REG_SZ" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.String)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.String)
                     End Using
                 ElseIf ValueKind = "REG_MULTI_SZ" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
                         ' REG_MULTI_SZ always stores a one-element array, so Value cannot carry
                         ' several entries.
-                        rk2.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
+                        targetKey.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
                     End Using
                 End If
             End Using
         ElseIf gvBits = "64" Then
             Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry64)
                 If ValueKind = "REG_DWORD" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.DWord)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
                     End Using
                 ElseIf ValueKind = "REG_SZ" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.String)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.String)
                     End Using
                 ElseIf ValueKind = "REG_MULTI_SZ" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
                     End Using
                 End If
             End Using
@@ -62,34 +62,34 @@ Module Changes
         MainForm.WriteLog("SetRegistryHKCU: ->", True, "")
         MainForm.WriteLog("SetRegistryHKCU: SubKey = " & SubKey & ", ValueName = " & ValueName & ", Value = " & Value & ", ValueKind = " & ValueKind, True, "")
         If gvBits = "32" Then
-            Using rk1 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.CurrentUser, RegistryView.Registry32)
+            Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.CurrentUser, RegistryView.Registry32)
                 If ValueKind = "REG_DWORD" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.DWord)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
                     End Using
                 ElseIf ValueKind = "REG_SZ" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.String)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.String)
                     End Using
                 ElseIf ValueKind = "REG_MULTI_SZ" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
                     End Using
                 End If
             End Using
         ElseIf gvBits = "64" Then
             Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.CurrentUser, RegistryView.Registry64)
                 If ValueKind = "REG_DWORD" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.DWord)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
                     End Using
                 ElseIf ValueKind = "REG_SZ" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.String)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.String)
                     End Using
                 ElseIf ValueKind = "REG_MULTI_SZ" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
                     End Using
                 End If
             End Using
@@ -104,34 +104,34 @@ Module Changes
         MainForm.WriteLog("SetRegistryHKU: ->", True, "")
         MainForm.WriteLog("SetRegistryHKU: SubKey = " & SubKey & ", ValueName = " & ValueName & ", Value = " & Value & ", ValueKind = " & ValueKind, True, "")
         If gvBits = "32" Then
-            Using rk1 As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.Users, RegistryView.Registry32)
+            Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.Users, RegistryView.Registry32)
                 If ValueKind = "REG_DWORD" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.DWord)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
                     End Using
                 ElseIf ValueKind = "REG_SZ" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.String)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.String)
                     End Using
                 ElseIf ValueKind = "REG_MULTI_SZ" Then
-                    Using rk2 As RegistryKey = rk1.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
                     End Using
                 End If
             End Using
         ElseIf gvBits = "64" Then
             Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.Users, RegistryView.Registry64)
                 If ValueKind = "REG_DWORD" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.DWord)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
                     End Using
                 ElseIf ValueKind = "REG_SZ" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, Value, RegistryValueKind.String)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, Value, RegistryValueKind.String)
                     End Using
                 ElseIf ValueKind = "REG_MULTI_SZ" Then
-                    Using rk2 As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
-                        rk2.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
+                    Using targetKey As RegistryKey = baseKey.CreateSubKey(SubKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
+                        targetKey.SetValue(ValueName, {Value}, RegistryValueKind.MultiString)
                     End Using
                 End If
             End Using
@@ -486,14 +486,14 @@ Module Changes
                 MainForm.WriteLog("Change_Word: setting 'AllowNetworkLocations' = ok", True, "")
             End If
             If gvWordExceptionOK = False Then
-                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "AllowSubFolders", 1, "REG_DWORD")
+                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1), "AllowSubFolders", 1, "REG_DWORD")
                 ' The path ends in a backslash, for example \\srv\data\. AllowSubfolders above
                 ' makes the folders below it trusted as well.
-                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "Path", "\\" & gvServer & "\" & gvShare & "\", "REG_SZ")
-                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "Description", "QuaroZo Datenordner", "REG_SZ")
+                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1), "Path", "\\" & gvServer & "\" & gvShare & "\", "REG_SZ")
+                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1), "Description", "QuaroZo Datenordner", "REG_SZ")
                 ' "yyy" prints the year with at least three digits, so a four-digit year is
                 ' written in full.
-                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1).ToString, "Date", Date.Now.ToString("MM/dd/yyy HH:mm"), "REG_SZ")
+                SetRegistryHKCU("Software\Microsoft\Office\" & gvWordVersion & ".0\Word\Security\Trusted Locations\Location" & CStr(lastLocationKey + 1), "Date", Date.Now.ToString("MM/dd/yyy HH:mm"), "REG_SZ")
                 MainForm.WriteLog("Change_Word: setting 'Trusted Locations' = ok", True, "")
             Else
                 If gvWordExceptionWithoutSubfolder Then
